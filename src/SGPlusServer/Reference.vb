@@ -11,6 +11,119 @@ Imports System.Xml.Serialization
 Namespace SGPlusServer
     
     ''' <summary>
+    ''' Client of the Plus subscription server. Url is read from the appSettings key
+    ''' SGPlusServer.PlusSubscriptionService.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.42"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Web.Services.WebServiceBindingAttribute(Name:="PlusSubscriptionServiceSoap", [Namespace]:="http://surveygold.com/PlusSubscriptionService")>  _
+    Partial Public Class PlusSubscriptionService
+        Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
+        
+        Private CreateSubscriberOperationCompleted As System.Threading.SendOrPostCallback
+        
+        Private UpdateSubscriberOperationCompleted As System.Threading.SendOrPostCallback
+        
+        Private ActivateTrialOperationCompleted As System.Threading.SendOrPostCallback
+        
+        Private ProfileClientOperationCompleted As System.Threading.SendOrPostCallback
+        
+        Public Sub New()
+            MyBase.New
+            Me.Url = System.Configuration.ConfigurationManager.AppSettings("SGPlusServer.PlusSubscriptionService")
+        End Sub
+        
+        Public Event CreateSubscriberCompleted As CreateSubscriberCompletedEventHandler
+        
+        Public Event UpdateSubscriberCompleted As UpdateSubscriberCompletedEventHandler
+        
+        Public Event ActivateTrialCompleted As ActivateTrialCompletedEventHandler
+        
+        Public Event ProfileClientCompleted As ProfileClientCompletedEventHandler
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://surveygold.com/PlusSubscriptionService/CreateSubscriber", RequestNamespace:="http://surveygold.com/PlusSubscriptionService", ResponseNamespace:="http://surveygold.com/PlusSubscriptionService", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function CreateSubscriber(ByVal vstrSubscriberName As String, ByVal vstrEmailAddress As String, ByVal vstrPhoneNumber As String) As CreateSubscriberResponse
+            Dim results() As Object = Me.Invoke("CreateSubscriber", New Object() {vstrSubscriberName, vstrEmailAddress, vstrPhoneNumber})
+            Return CType(results(0),CreateSubscriberResponse)
+        End Function
+        
+        Public Sub CreateSubscriberAsync(ByVal vstrSubscriberName As String, ByVal vstrEmailAddress As String, ByVal vstrPhoneNumber As String, ByVal userState As Object)
+            If (Me.CreateSubscriberOperationCompleted Is Nothing) Then
+                Me.CreateSubscriberOperationCompleted = AddressOf Me.OnCreateSubscriberOperationCompleted
+            End If
+            Me.InvokeAsync("CreateSubscriber", New Object() {vstrSubscriberName, vstrEmailAddress, vstrPhoneNumber}, Me.CreateSubscriberOperationCompleted, userState)
+        End Sub
+        
+        Private Sub OnCreateSubscriberOperationCompleted(ByVal arg As Object)
+            If (Not (Me.CreateSubscriberCompletedEvent) Is Nothing) Then
+                Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
+                RaiseEvent CreateSubscriberCompleted(Me, New CreateSubscriberCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+            End If
+        End Sub
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://surveygold.com/PlusSubscriptionService/UpdateSubscriber", RequestNamespace:="http://surveygold.com/PlusSubscriptionService", ResponseNamespace:="http://surveygold.com/PlusSubscriptionService", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function UpdateSubscriber(ByVal vstrSubscriberGUID As String, ByVal vstrSubscriberName As String, ByVal vstrEmailAddress As String, ByVal vstrPhoneNumber As String) As UpdateSubscriberResponse
+            Dim results() As Object = Me.Invoke("UpdateSubscriber", New Object() {vstrSubscriberGUID, vstrSubscriberName, vstrEmailAddress, vstrPhoneNumber})
+            Return CType(results(0),UpdateSubscriberResponse)
+        End Function
+        
+        Public Sub UpdateSubscriberAsync(ByVal vstrSubscriberGUID As String, ByVal vstrSubscriberName As String, ByVal vstrEmailAddress As String, ByVal vstrPhoneNumber As String, ByVal userState As Object)
+            If (Me.UpdateSubscriberOperationCompleted Is Nothing) Then
+                Me.UpdateSubscriberOperationCompleted = AddressOf Me.OnUpdateSubscriberOperationCompleted
+            End If
+            Me.InvokeAsync("UpdateSubscriber", New Object() {vstrSubscriberGUID, vstrSubscriberName, vstrEmailAddress, vstrPhoneNumber}, Me.UpdateSubscriberOperationCompleted, userState)
+        End Sub
+        
+        Private Sub OnUpdateSubscriberOperationCompleted(ByVal arg As Object)
+            If (Not (Me.UpdateSubscriberCompletedEvent) Is Nothing) Then
+                Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
+                RaiseEvent UpdateSubscriberCompleted(Me, New UpdateSubscriberCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+            End If
+        End Sub
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://surveygold.com/PlusSubscriptionService/ActivateTrial", RequestNamespace:="http://surveygold.com/PlusSubscriptionService", ResponseNamespace:="http://surveygold.com/PlusSubscriptionService", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function ActivateTrial(ByVal vstrSubscriberGUID As String) As ActivateTrialResponse
+            Dim results() As Object = Me.Invoke("ActivateTrial", New Object() {vstrSubscriberGUID})
+            Return CType(results(0),ActivateTrialResponse)
+        End Function
+        
+        Public Sub ActivateTrialAsync(ByVal vstrSubscriberGUID As String, ByVal userState As Object)
+            If (Me.ActivateTrialOperationCompleted Is Nothing) Then
+                Me.ActivateTrialOperationCompleted = AddressOf Me.OnActivateTrialOperationCompleted
+            End If
+            Me.InvokeAsync("ActivateTrial", New Object() {vstrSubscriberGUID}, Me.ActivateTrialOperationCompleted, userState)
+        End Sub
+        
+        Private Sub OnActivateTrialOperationCompleted(ByVal arg As Object)
+            If (Not (Me.ActivateTrialCompletedEvent) Is Nothing) Then
+                Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
+                RaiseEvent ActivateTrialCompleted(Me, New ActivateTrialCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+            End If
+        End Sub
+        
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://surveygold.com/PlusSubscriptionService/ProfileClient", RequestNamespace:="http://surveygold.com/PlusSubscriptionService", ResponseNamespace:="http://surveygold.com/PlusSubscriptionService", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function ProfileClient(ByVal vstrSubscriberGUID As String, ByVal vstrClientGUID As String, ByVal vstrClientEdition As String, ByVal vstrClientVersion As String, ByVal vlngRespondentCount As Integer, ByVal vdtmDateMostRecentRespondent As Date) As ProfileClientResponse
+            Dim results() As Object = Me.Invoke("ProfileClient", New Object() {vstrSubscriberGUID, vstrClientGUID, vstrClientEdition, vstrClientVersion, vlngRespondentCount, vdtmDateMostRecentRespondent})
+            Return CType(results(0),ProfileClientResponse)
+        End Function
+        
+        Public Sub ProfileClientAsync(ByVal vstrSubscriberGUID As String, ByVal vstrClientGUID As String, ByVal vstrClientEdition As String, ByVal vstrClientVersion As String, ByVal vlngRespondentCount As Integer, ByVal vdtmDateMostRecentRespondent As Date, ByVal userState As Object)
+            If (Me.ProfileClientOperationCompleted Is Nothing) Then
+                Me.ProfileClientOperationCompleted = AddressOf Me.OnProfileClientOperationCompleted
+            End If
+            Me.InvokeAsync("ProfileClient", New Object() {vstrSubscriberGUID, vstrClientGUID, vstrClientEdition, vstrClientVersion, vlngRespondentCount, vdtmDateMostRecentRespondent}, Me.ProfileClientOperationCompleted, userState)
+        End Sub
+        
+        Private Sub OnProfileClientOperationCompleted(ByVal arg As Object)
+            If (Not (Me.ProfileClientCompletedEvent) Is Nothing) Then
+                Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
+                RaiseEvent ProfileClientCompleted(Me, New ProfileClientCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+            End If
+        End Sub
+    End Class
+    
+    ''' <summary>
     ''' The XmlType namespace must match the service's namespace character for character, or the
     ''' reply will not map onto this class. The properties carry no XmlElement attributes, so each
     ''' one is read from an element of its own name. Renaming a property quietly drops that value.
