@@ -12,7 +12,7 @@ Public Class ClientUpdateSubscriberResponse
 	Private mintSubscriberStatus As SGPlusServer.SubscriberStatusEnum
 	Private mdtDateStarted As Date
 	Private mdtDateExpiration As Date
-	Private mintMaximumSubcribers As Integer
+	Private mintMaximumSubscribers As Integer
 	Private mintSubscriptionStatus As SGPlusServer.SubscriptionStatusEnum
 	Private mintDiscountStatus As SGPlusServer.DiscountStatusEnum
 	Private mintUpgradeFromVersion As Integer
@@ -65,10 +65,10 @@ Public Class ClientUpdateSubscriberResponse
 	End Property
 	Public Property MaximumSubscribers() As Integer
 		Get
-			MaximumSubscribers = mintMaximumSubcribers
+			MaximumSubscribers = mintMaximumSubscribers
 		End Get
 		Set(ByVal Value As Integer)
-			mintMaximumSubcribers = Value
+			mintMaximumSubscribers = Value
 		End Set
 	End Property
 	Public Property SubscriptionStatus() As SGPlusServer.SubscriptionStatusEnum
@@ -126,7 +126,7 @@ Public Class ClientUpdateSubscriberResponse
 					ByVal vintSubscriberStatus As SGPlusServer.SubscriberStatusEnum, _
 					ByVal vdtDateStarted As Date, _
 					ByVal vdtDateExpiration As Date, _
-					ByVal vintMaximumSubcribers As Integer, _
+					ByVal vintMaximumSubscribers As Integer, _
 					ByVal vintSubscriptionStatus As SGPlusServer.SubscriptionStatusEnum, _
 					ByVal vintDiscountStatus As SGPlusServer.DiscountStatusEnum, _
 					ByVal vintUpgradeFromVersion As Integer)
@@ -136,7 +136,7 @@ Public Class ClientUpdateSubscriberResponse
 		Me.SubscriberStatus = vintSubscriberStatus
 		Me.DateStarted = vdtDateStarted
 		Me.DateExpiration = vdtDateExpiration
-		Me.MaximumSubscribers = vintMaximumSubcribers
+		Me.MaximumSubscribers = vintMaximumSubscribers
 		Me.SubscriptionStatus = vintSubscriptionStatus
 		Me.UpgradeFromVersion = vintUpgradeFromVersion
 		Me.DiscountStatus = vintDiscountStatus
@@ -153,7 +153,7 @@ Public Class ClientUpdateSubscriberResponse
 		' and expires on the same day.
 		mdtDateStarted = System.DateTime.Today
 		mdtDateExpiration = System.DateTime.Today
-		mintMaximumSubcribers = 0
+		mintMaximumSubscribers = 0
 		' Same default state as the profile response: awaiting activation and no discount
 		' eligibility.
 		mintSubscriptionStatus = SGPlusServer.SubscriptionStatusEnum.AwaitingActivation
